@@ -32,8 +32,8 @@ Public Class FrmMain
   Private Const CColDescription As Integer = 5
   ''' <summary>
   ''' The item being worked on is always Lst.CheckedItems(0). Finished rows are removed and failed
-  ''' ones unchecked, so each call moves on to the next checked row. With none left, the run ends
-  ''' and the list and tree are unlocked.
+  ''' ones unchecked, so each call moves on to the next checked row. With none left, the run ends:
+  ''' the action after all downloads is taken when it is set, and the list and tree are unlocked.
   ''' </summary>
   Sub StartNext()
     If Lst.CheckedItems.Count() > 0 Then
@@ -43,6 +43,9 @@ Public Class FrmMain
       Browser.Navigate(tmpstr)
     Else
       RefreshTimer.Enabled = False
+      If FrmSettings.Activate.Checked() = True Then
+        FrmSettings.runProgram()
+      End If
       MsgBox("There isn't any Item 'Checked' for Download.", MsgBoxStyle.Exclamation)
       Lst.Enabled = True
       TV.Enabled = True
@@ -200,6 +203,7 @@ Public Class FrmMain
       Lst.CheckedItems(0).SubItems(5).Text = e.Error.Message
       ' Unchecking takes the row out of CheckedItems, so the next StartNext skips it.
       Lst.CheckedItems(0).Checked = False
+      StartNext()
     Else
       Try
         Wc.CancelAsync()
@@ -234,9 +238,6 @@ Public Class FrmMain
         StartNext()
       Else
         Th.Abort()
-        If FrmSettings.Activate.Checked() = True Then
-          FrmSettings.runProgram()
-        End If
       End If
     End If
   End Sub
