@@ -1,0 +1,45 @@
+Imports System.Net
+
+Public Class RunTests
+  Private Shared ReadOnly Files As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
+
+  ' The hotfile.com stand-in, reached through the proxy setting as the program reaches it when started
+  ' from the README.
+  Shared Sub New()
+    Directory.CreateDirectory(Files)
+    Dim free As New Sockets.TcpListener(IPAddress.Loopback, 0)
+    free.Start()
+    Dim port As Integer = CType(free.LocalEndpoint, IPEndPoint).Port
+    free.Stop()
+    HotFile.Server.Start(Files, port, 0, 0)
+    WebRequest.DefaultWebProxy = New WebProxy("127.0.0.1", port)
+  End Sub
+
+  Private Shared Sub Queue(ByVal app As Driver, ByVal ParamArray names() As String)
+    Directory.CreateDirectory(Path.Combine(app.Folder, "in"))
+    For Each name As String In names
+      Call New Downloadings().InsertNewURL(New Downloadings.Downloading With {.URL = "http://hotfile.com/dl/1/k/" & name & ".html", .Path = Path.Combine(app.Folder, "in"), .Checked = True})
+    Next
+  End Sub
+
+  <Fact>
+  Public Sub StartDownloadsEachCheckedLinkAndMovesItToCompleted()
+    Dim bytes(150000) As Byte
+    Call New Random(7).NextBytes(bytes)
+    File.WriteAllBytes(Path.Combine(Files, "one.bin"), bytes)
+    Using app As New Driver
+      Queue(app, "one.bin", "missing.bin")
+      Dim main As FrmMain = app.Show()
+      main.btnStart.PerformClick()
+      Assert.True(app.Pump(Function() app.Messages.Count > 0))
+      Assert.Equal("There isn't any Item 'Checked' for Download.", app.Messages.Single())
+      Assert.Equal(bytes, File.ReadAllBytes(Path.Combine(app.Folder, "in", "one.bin")))
+      Assert.Equal("http://hotfile.com/dl/1/k/one.bin.html", New Completeds().GetRecords().Single().URL)
+      Assert.Equal("Completed (1)", main.TV.Nodes(0).Nodes("Completed").Text)
+      Dim failed As ListViewItem = main.Lst.Items.Cast(Of ListViewItem).Single()
+      Assert.Equal({"http://hotfile.com/dl/1/k/missing.bin.html", "Error"}, {failed.Text, failed.SubItems(1).Text})
+      Assert.False(failed.Checked)
+      Assert.True(main.Lst.Enabled)
+    End Using
+  End Sub
+End Class
