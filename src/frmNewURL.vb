@@ -73,6 +73,8 @@ Public Class FrmNewURL
     End Function
 
     Private Sub FrmNewURL_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        ' An edit keeps the link that it was opened with.
+        If EditID > 0 Then Return
         Try
             ' Reading the clipboard can fail while another program holds it; the box is then left
             ' unchanged.
