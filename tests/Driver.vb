@@ -64,7 +64,8 @@ Public Class Driver
       Messages.Add(CStr(text.GetValue(top)))
       top.DialogResult = Answer
     ElseIf Drive IsNot Nothing Then
-      Drive(top)
+      ' After this tick, so that the boxes that the dialog opens are answered by the next ones.
+      top.BeginInvoke(Drive, top)
     End If
   End Sub
 

@@ -3,6 +3,15 @@ Public Class FrmMainTests
     Return New Downloadings.Downloading With {.URL = url, .Path = Path.GetTempPath(), .Checked = checked}
   End Function
 
+  ' A folder put first on PATH holding a program of that name that writes its arguments to a file.
+  Private Shared Function FakeProgram(ByVal app As Driver, ByVal name As String) As String
+    Dim script As String = Path.Combine(app.Folder, name)
+    File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$*"" > """ & script & ".args""" & vbLf)
+    Shell("chmod +x " & script, AppWinStyle.Hide, True)
+    Environment.SetEnvironmentVariable("PATH", app.Folder & ":" & Environment.GetEnvironmentVariable("PATH"))
+    Return script & ".args"
+  End Function
+
   <Fact>
   Public Sub StartShowsTheThreeListsWithDownloadingSelected()
     Using app As New Driver
@@ -15,6 +24,178 @@ Public Class FrmMainTests
       Assert.Equal("http://hotfile.com/dl/1/a/one.zip.html", main.Lst.Items(0).Text)
       Assert.Equal("Queued", main.Lst.Items(0).SubItems(1).Text)
       Assert.True(main.btnStart.Enabled)
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub SelectingANodeListsItsTable()
+    Using app As New Driver
+      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/queued.zip.html"))
+      Call New Completeds().InsertNewURL(Link("http://hotfile.com/dl/2/b/done.zip.html"))
+      Dim main As FrmMain = app.Show()
+      main.TV.SelectedNode = main.TV.Nodes(0).Nodes("Completed")
+      Assert.Equal({"http://hotfile.com/dl/2/b/done.zip.html", "Completed"}, {main.Lst.Items(0).Text, main.Lst.Items(0).SubItems(1).Text})
+      Assert.Equal("Completed (1)", main.TV.SelectedNode.Text)
+      Assert.False(main.btnStart.Enabled)
+      main.TV.SelectedNode = main.TV.Nodes(0).Nodes("Failed")
+      Assert.Equal(0, main.Lst.Items.Count)
+      Assert.Equal("Failed (0)", main.TV.SelectedNode.Text)
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub AddUrlStoresTheLinkQueuedAndChecked()
+    Using app As New Driver
+      Dim main As FrmMain = app.Show()
+      app.Answer = DialogResult.Yes
+      app.Drive = Sub(form)
+                    Dim dialog As FrmNewURL = CType(form, FrmNewURL)
+                    dialog.txtURL.Text = ""
+                    dialog.btnAdd.PerformClick()
+                    dialog.txtURL.Text = "http://127.0.0.1:9/dl/new.zip.html"
+                    dialog.btnAdd.PerformClick()
+                  End Sub
+      main.btnAddURL.PerformClick()
+      Assert.Equal("Add a Hotfile.com Link in URLbox First", app.Messages(0))
+      Assert.StartsWith("The URL you entered is not a valid URL.", app.Messages(1))
+      Dim row As ListViewItem = main.Lst.Items(0)
+      Assert.Equal({"http://127.0.0.1:9/dl/new.zip.html", "Queued"}, {row.Text, row.SubItems(1).Text})
+      Assert.True(row.Checked)
+      Assert.Equal("Downloading (1)", main.TV.SelectedNode.Text)
+      Assert.True(New Downloadings().GetRecord("http://127.0.0.1:9/dl/new.zip.html").Checked)
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub ImportAddsNewLinksAndRefusesListedOnes()
+    Using app As New Driver
+      Call New Completeds().InsertNewURL(Link("http://127.0.0.1:9/done.html"))
+      Dim links As String = Path.Combine(app.Folder, "links.txt")
+      File.WriteAllLines(links, {"http://127.0.0.1:9/a.html", "http://127.0.0.1:9/done.html", "http://127.0.0.1:9/b.html"})
+      Dim main As FrmMain = app.Show()
+      app.Answer = DialogResult.Yes
+      app.Drive = Sub(form)
+                    Dim name As ComboBox = Driver.Find(Of ComboBox)(form, "Links.txt")
+                    If name IsNot Nothing Then name.Text = links
+                    Dim button As Button = If(Driver.Find(Of Button)(form, "Open"), Driver.Find(Of Button)(form, "OK"))
+                    button.PerformClick()
+                  End Sub
+      main.btnImport.PerformClick()
+      Assert.Contains("URL Exist in Completed Links: " & vbCrLf & vbCrLf & "http://127.0.0.1:9/done.html", app.Messages)
+      Assert.Equal("2 Link(s) Added to Downloading Links Successfully.", app.Messages.Last())
+      Assert.Equal({"http://127.0.0.1:9/a.html", "http://127.0.0.1:9/b.html"}, New Downloadings().GetRecords().Select(Function(record) record.URL))
+      Assert.Equal(2, main.Lst.Items.Count)
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub EditStoresTheChangedLinkAndFolder()
+    Using app As New Driver
+      Call New Downloadings().InsertNewURL(Link("http://127.0.0.1:9/old.html"))
+      Dim main As FrmMain = app.Show()
+      Dim opened As String = Nothing
+      app.Answer = DialogResult.Yes
+      app.Drive = Sub(form)
+                    Dim dialog As FrmNewURL = CType(form, FrmNewURL)
+                    opened = dialog.txtURL.Text
+                    dialog.txtURL.Text = "http://127.0.0.1:9/new.html"
+                    dialog.txtSaveto.Text = app.Folder
+                    dialog.btnAdd.PerformClick()
+                  End Sub
+      main.Lst.Items(0).Selected = True
+      main.mnmEdit.PerformClick()
+      Assert.Equal("http://127.0.0.1:9/old.html", opened)
+      Dim record As Downloadings.Downloading = New Downloadings().GetRecords().Single()
+      Assert.Equal({"http://127.0.0.1:9/new.html", app.Folder}, {record.URL, record.Path})
+      Assert.Equal("http://127.0.0.1:9/new.html", main.Lst.Items(0).Text)
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub DeleteRemovesTheSelectedRowsFromListAndTable()
+    Using app As New Driver
+      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
+      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/2/a/two.zip.html"))
+      Dim main As FrmMain = app.Show()
+      main.Lst.Items(0).Selected = True
+      main.btnDelete.PerformClick()
+      Assert.Equal("Are you sure to remove Selected Link(s) from list?", app.Messages.Single())
+      Assert.Equal("http://hotfile.com/dl/2/a/two.zip.html", main.Lst.Items.Cast(Of ListViewItem).Single().Text)
+      Assert.Equal("http://hotfile.com/dl/2/a/two.zip.html", New Downloadings().GetRecords().Single().URL)
+      Assert.Equal("Downloading (1)", main.TV.SelectedNode.Text)
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub CheckMarksAreStored()
+    Using app As New Driver
+      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
+      Dim main As FrmMain = app.Show()
+      main.Lst.Items(0).Checked = False
+      Assert.False(New Downloadings().GetRecords().Single().Checked)
+      Assert.False(main.btnStart.Enabled)
+      main.mnmCheckAll.PerformClick()
+      Assert.True(New Downloadings().GetRecords().Single().Checked)
+      Assert.True(main.btnStart.Enabled)
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub SelectAllAndCopyUrl()
+    Using app As New Driver
+      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
+      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/2/a/two.zip.html"))
+      Dim main As FrmMain = app.Show()
+      main.mnmSelectAll.PerformClick()
+      Assert.Equal(2, main.Lst.SelectedItems.Count)
+      main.mnmCopy.PerformClick()
+      Assert.Equal("http://hotfile.com/dl/1/a/one.zip.html", Clipboard.GetText())
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub ExportWritesTheShownUrls()
+    Using app As New Driver
+      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
+      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/2/a/two.zip.html"))
+      Dim main As FrmMain = app.Show()
+      Dim target As String = Path.Combine(app.Folder, "urls.txt")
+      app.Drive = Sub(form)
+                    Driver.Find(Of ComboBox)(form, "").Text = target
+                    Driver.Find(Of Button)(form, "Save").PerformClick()
+                  End Sub
+      main.mnuExport.PerformClick()
+      Assert.Equal({"http://hotfile.com/dl/1/a/one.zip.html", "http://hotfile.com/dl/2/a/two.zip.html"}, File.ReadAllLines(target))
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub OpenDirectoryStartsExplorerWithTheRowsFolder()
+    Using app As New Driver
+      Dim args As String = FakeProgram(app, "Explorer")
+      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
+      Dim main As FrmMain = app.Show()
+      main.Lst.Items(0).Selected = True
+      main.mnuOpenDir.PerformClick()
+      Assert.True(app.Pump(Function() File.Exists(args)))
+      Assert.Equal(Path.GetTempPath(), File.ReadAllText(args).Trim())
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub ARunThatEndsTakesTheChosenAction()
+    Using app As New Driver
+      Dim args As String = FakeProgram(app, "ShutDown")
+      Dim settings As FrmSettings = HotFileAutoDownloader.My.MyProject.Forms.FrmSettings
+      settings.Activate.Checked = True
+      settings.BeepOnEvent.Checked = False
+      settings.cmbProgram.Items.Add(".ShutDown")
+      settings.cmbProgram.SelectedIndex = 0
+      Dim main As FrmMain = app.Show()
+      main.StartNext()
+      Assert.True(app.Pump(Function() File.Exists(args)))
+      Assert.Equal("-s -f -t 180", File.ReadAllText(args).Trim())
+      Assert.Equal("There isn't any Item 'Checked' for Download.", app.Messages.Single())
     End Using
   End Sub
 End Class
