@@ -783,9 +783,10 @@ Public Class FrmMain
       Percents99_Count = 0
       AbortDownload()
       Lst.CheckedItems(0).SubItems(1).Text = "Retry on last"
-      Lst.Items.Add(Lst.CheckedItems(0))
+      Lst.Items.Add(Lst.CheckedItems(0).Clone())
       Lst.Items.RemoveAt(Lst.CheckedItems(0).Index)
-      StartNext()
+      ' AbortDownload unlocked the list; Start locks it again for the next item.
+      btnStart_Click(sender, e)
     ElseIf Lst.CheckedItems(0).SubItems(1).Text = "99%" Then
       Percents99_Count = Percents99_Count + 1
       Statusbar.Text = "Now 99% stayed for " & Percents99_Count & " Seconds of 300 Seconds"

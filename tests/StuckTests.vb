@@ -1,0 +1,19 @@
+Imports System.Reflection
+
+Public Class StuckTests
+  <Fact>
+  Public Sub FiveMinutesAt99PercentMovesTheRowToTheEndAndStartsTheNext()
+    Using app As New Driver
+      For Each name As String In {"first", "second"}
+        Call New Downloadings().InsertNewURL(New Downloadings.Downloading With {.URL = "http://127.0.0.1:9/" & name & ".html", .Path = app.Folder, .Checked = True})
+      Next
+      Dim main As FrmMain = app.Show()
+      main.btnStart.PerformClick()
+      GetType(FrmMain).GetField("Percents99_Count", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(main, 300)
+      GetType(FrmMain).GetMethod("Percents99_Tick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, {main.Percents99, EventArgs.Empty})
+      Assert.Equal({"http://127.0.0.1:9/second.html", "http://127.0.0.1:9/first.html"}, main.Lst.Items.Cast(Of ListViewItem).Select(Function(row) row.Text))
+      Assert.Equal({"Navigating", "Retry on last"}, main.Lst.Items.Cast(Of ListViewItem).Select(Function(row) row.SubItems(1).Text))
+      Assert.False(main.Lst.Enabled)
+    End Using
+  End Sub
+End Class
