@@ -1,5 +1,5 @@
 Imports System.Reflection
-Imports HotFileAutoDownloader.My
+Imports System.Threading
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -15,19 +15,52 @@ Public Class Driver
   Public Answer As DialogResult = DialogResult.OK
   Public Drive As Action(Of Form)
   Private Driven As New List(Of Form)
-  Private WithEvents Closer As New Timer With {.Interval = 100}
+  Private WithEvents Closer As New Windows.Forms.Timer With {.Interval = 100}
 
-  Public Sub New()
+  Private Sub New()
     Directory.CreateDirectory(Folder)
     AppDomain.CurrentDomain.SetData("DataDirectory", Folder)
-    MyProject.Forms.FrmMain = Nothing
-    MyProject.Forms.FrmSettings = Nothing
+    HotFileAutoDownloader.My.MyProject.Forms.FrmMain = Nothing
+    HotFileAutoDownloader.My.MyProject.Forms.FrmSettings = Nothing
     Closer.Start()
+  End Sub
+
+  ' The tests share one window thread, as Mono's WinForms hands events on to the first one it saw.
+  Private Shared ReadOnly Work As New Concurrent.BlockingCollection(Of Action)
+  Private Shared ReadOnly Window As Thread = StartWindowThread()
+
+  Private Shared Function StartWindowThread() As Thread
+    Dim worker As New Thread(Sub()
+                               For Each item As Action In Work.GetConsumingEnumerable()
+                                 item()
+                               Next
+                             End Sub)
+    worker.IsBackground = True
+    worker.SetApartmentState(ApartmentState.STA)
+    worker.Start()
+    Return worker
+  End Function
+
+  Public Shared Sub Run(ByVal test As Action(Of Driver))
+    Dim failure As Runtime.ExceptionServices.ExceptionDispatchInfo = Nothing
+    Dim done As New ManualResetEventSlim
+    Work.Add(Sub()
+               Try
+                 Using app As New Driver
+                   test(app)
+                 End Using
+               Catch ex As Exception
+                 failure = Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex)
+               End Try
+               done.Set()
+             End Sub)
+    done.Wait()
+    If failure IsNot Nothing Then failure.Throw()
   End Sub
 
   Public ReadOnly Property Main() As FrmMain
     Get
-      Return MyProject.Forms.FrmMain
+      Return HotFileAutoDownloader.My.MyProject.Forms.FrmMain
     End Get
   End Property
 
@@ -41,7 +74,7 @@ Public Class Driver
     Dim until As Date = Now.AddSeconds(seconds)
     While Not done() AndAlso Now < until
       Application.DoEvents()
-      Threading.Thread.Sleep(10)
+      Thread.Sleep(10)
     End While
     Return done()
   End Function
@@ -71,7 +104,5 @@ Public Class Driver
 
   Public Sub Dispose() Implements IDisposable.Dispose
     Closer.Stop()
-    MyProject.Forms.FrmMain = Nothing
-    MyProject.Forms.FrmSettings = Nothing
   End Sub
 End Class

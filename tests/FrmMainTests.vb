@@ -14,7 +14,7 @@ Public Class FrmMainTests
 
   <Fact>
   Public Sub StartShowsTheThreeListsWithDownloadingSelected()
-    Using app As New Driver
+    Driver.Run(Sub(app)
       Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
       Dim main As FrmMain = app.Show()
       Dim root As TreeNode = main.TV.Nodes(0)
@@ -24,12 +24,12 @@ Public Class FrmMainTests
       Assert.Equal("http://hotfile.com/dl/1/a/one.zip.html", main.Lst.Items(0).Text)
       Assert.Equal("Queued", main.Lst.Items(0).SubItems(1).Text)
       Assert.True(main.btnStart.Enabled)
-    End Using
+    End Sub)
   End Sub
 
   <Fact>
   Public Sub SelectingANodeListsItsTable()
-    Using app As New Driver
+    Driver.Run(Sub(app)
       Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/queued.zip.html"))
       Call New Completeds().InsertNewURL(Link("http://hotfile.com/dl/2/b/done.zip.html"))
       Dim main As FrmMain = app.Show()
@@ -40,12 +40,12 @@ Public Class FrmMainTests
       main.TV.SelectedNode = main.TV.Nodes(0).Nodes("Failed")
       Assert.Equal(0, main.Lst.Items.Count)
       Assert.Equal("Failed (0)", main.TV.SelectedNode.Text)
-    End Using
+    End Sub)
   End Sub
 
   <Fact>
   Public Sub AddUrlStoresTheLinkQueuedAndChecked()
-    Using app As New Driver
+    Driver.Run(Sub(app)
       Dim main As FrmMain = app.Show()
       app.Answer = DialogResult.Yes
       app.Drive = Sub(form)
@@ -63,12 +63,12 @@ Public Class FrmMainTests
       Assert.True(row.Checked)
       Assert.Equal("Downloading (1)", main.TV.SelectedNode.Text)
       Assert.True(New Downloadings().GetRecord("http://127.0.0.1:9/dl/new.zip.html").Checked)
-    End Using
+    End Sub)
   End Sub
 
   <Fact>
   Public Sub ImportAddsNewLinksAndRefusesListedOnes()
-    Using app As New Driver
+    Driver.Run(Sub(app)
       Call New Completeds().InsertNewURL(Link("http://127.0.0.1:9/done.html"))
       Dim links As String = Path.Combine(app.Folder, "links.txt")
       File.WriteAllLines(links, {"http://127.0.0.1:9/a.html", "http://127.0.0.1:9/done.html", "http://127.0.0.1:9/b.html"})
@@ -85,12 +85,12 @@ Public Class FrmMainTests
       Assert.Equal("2 Link(s) Added to Downloading Links Successfully.", app.Messages.Last())
       Assert.Equal({"http://127.0.0.1:9/a.html", "http://127.0.0.1:9/b.html"}, New Downloadings().GetRecords().Select(Function(record) record.URL))
       Assert.Equal(2, main.Lst.Items.Count)
-    End Using
+    End Sub)
   End Sub
 
   <Fact>
   Public Sub EditStoresTheChangedLinkAndFolder()
-    Using app As New Driver
+    Driver.Run(Sub(app)
       Call New Downloadings().InsertNewURL(Link("http://127.0.0.1:9/old.html"))
       Dim main As FrmMain = app.Show()
       Dim opened As String = Nothing
@@ -108,12 +108,12 @@ Public Class FrmMainTests
       Dim record As Downloadings.Downloading = New Downloadings().GetRecords().Single()
       Assert.Equal({"http://127.0.0.1:9/new.html", app.Folder}, {record.URL, record.Path})
       Assert.Equal("http://127.0.0.1:9/new.html", main.Lst.Items(0).Text)
-    End Using
+    End Sub)
   End Sub
 
   <Fact>
   Public Sub DeleteRemovesTheSelectedRowsFromListAndTable()
-    Using app As New Driver
+    Driver.Run(Sub(app)
       Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
       Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/2/a/two.zip.html"))
       Dim main As FrmMain = app.Show()
@@ -123,12 +123,12 @@ Public Class FrmMainTests
       Assert.Equal("http://hotfile.com/dl/2/a/two.zip.html", main.Lst.Items.Cast(Of ListViewItem).Single().Text)
       Assert.Equal("http://hotfile.com/dl/2/a/two.zip.html", New Downloadings().GetRecords().Single().URL)
       Assert.Equal("Downloading (1)", main.TV.SelectedNode.Text)
-    End Using
+    End Sub)
   End Sub
 
   <Fact>
   Public Sub CheckMarksAreStored()
-    Using app As New Driver
+    Driver.Run(Sub(app)
       Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
       Dim main As FrmMain = app.Show()
       main.Lst.Items(0).Checked = False
@@ -137,12 +137,12 @@ Public Class FrmMainTests
       main.mnmCheckAll.PerformClick()
       Assert.True(New Downloadings().GetRecords().Single().Checked)
       Assert.True(main.btnStart.Enabled)
-    End Using
+    End Sub)
   End Sub
 
   <Fact>
   Public Sub SelectAllAndCopyUrl()
-    Using app As New Driver
+    Driver.Run(Sub(app)
       Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
       Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/2/a/two.zip.html"))
       Dim main As FrmMain = app.Show()
@@ -150,12 +150,12 @@ Public Class FrmMainTests
       Assert.Equal(2, main.Lst.SelectedItems.Count)
       main.mnmCopy.PerformClick()
       Assert.Equal("http://hotfile.com/dl/1/a/one.zip.html", Clipboard.GetText())
-    End Using
+    End Sub)
   End Sub
 
   <Fact>
   Public Sub ExportWritesTheShownUrls()
-    Using app As New Driver
+    Driver.Run(Sub(app)
       Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
       Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/2/a/two.zip.html"))
       Dim main As FrmMain = app.Show()
@@ -166,12 +166,12 @@ Public Class FrmMainTests
                   End Sub
       main.mnuExport.PerformClick()
       Assert.Equal({"http://hotfile.com/dl/1/a/one.zip.html", "http://hotfile.com/dl/2/a/two.zip.html"}, File.ReadAllLines(target))
-    End Using
+    End Sub)
   End Sub
 
   <Fact>
   Public Sub OpenDirectoryStartsExplorerWithTheRowsFolder()
-    Using app As New Driver
+    Driver.Run(Sub(app)
       Dim args As String = FakeProgram(app, "Explorer")
       Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
       Dim main As FrmMain = app.Show()
@@ -179,12 +179,12 @@ Public Class FrmMainTests
       main.mnuOpenDir.PerformClick()
       Assert.True(app.Pump(Function() File.Exists(args)))
       Assert.Equal(Path.GetTempPath(), File.ReadAllText(args).Trim())
-    End Using
+    End Sub)
   End Sub
 
   <Fact>
   Public Sub ARunThatEndsTakesTheChosenAction()
-    Using app As New Driver
+    Driver.Run(Sub(app)
       Dim args As String = FakeProgram(app, "ShutDown")
       Dim settings As FrmSettings = HotFileAutoDownloader.My.MyProject.Forms.FrmSettings
       settings.Activate.Checked = True
@@ -196,6 +196,44 @@ Public Class FrmMainTests
       Assert.True(app.Pump(Function() File.Exists(args)))
       Assert.Equal("-s -f -t 180", File.ReadAllText(args).Trim())
       Assert.Equal("There isn't any Item 'Checked' for Download.", app.Messages.Single())
-    End Using
+    End Sub)
+  End Sub
+
+  <Fact>
+  Public Sub ProductWebsiteGoesToTheBrowser()
+    Driver.Run(Sub(app)
+      Dim args As String = FakeProgram(app, "xdg-open")
+      app.Show().mnuGoWebsite.PerformClick()
+      Assert.True(app.Pump(Function() File.Exists(args)))
+      Assert.Equal("http://www.Belmelin.example/Projects/HFAD", File.ReadAllText(args).Trim())
+    End Sub)
+  End Sub
+
+  <Fact>
+  Public Sub SettingsAskForAnActionAndKeepAddedProgramsOnce()
+    Driver.Run(Sub(app)
+      Dim ini As String = Path.Combine(Application.StartupPath, "Programs.ini")
+      File.Delete(ini)
+      Dim program As String = Path.Combine(app.Folder, "after.sh")
+      Dim enabled As Boolean = False
+      app.Drive = Sub(form)
+                    Dim settings As FrmSettings = CType(form, FrmSettings)
+                    settings.Activate.Checked = True
+                    enabled = settings.GroupBox1.Enabled
+                    settings.btnOK.PerformClick()
+                    settings.AddToProgramList(program)
+                    settings.AddToProgramList(program)
+                    settings.btnCancel.PerformClick()
+                  End Sub
+      app.Show().btnSettings.PerformClick()
+      Assert.True(enabled)
+      Assert.Equal("Please select a Program to Run on event", app.Messages.Single())
+      Dim again As New FrmSettings
+      again.Show()
+      Assert.Equal({".ShutDown", ".LogOff", ".Restart", program}, again.cmbProgram.Items.Cast(Of String))
+      again.Close()
+      Assert.Equal(program & vbCrLf, File.ReadAllText(ini))
+      File.Delete(ini)
+    End Sub)
   End Sub
 End Class

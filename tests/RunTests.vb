@@ -27,7 +27,7 @@ Public Class RunTests
     Dim bytes(150000) As Byte
     Call New Random(7).NextBytes(bytes)
     File.WriteAllBytes(Path.Combine(Files, "one.bin"), bytes)
-    Using app As New Driver
+    Driver.Run(Sub(app)
       Queue(app, "one.bin", "missing.bin")
       Dim main As FrmMain = app.Show()
       main.btnStart.PerformClick()
@@ -40,6 +40,6 @@ Public Class RunTests
       Assert.Equal({"http://hotfile.com/dl/1/k/missing.bin.html", "Error"}, {failed.Text, failed.SubItems(1).Text})
       Assert.False(failed.Checked)
       Assert.True(main.Lst.Enabled)
-    End Using
+    End Sub)
   End Sub
 End Class

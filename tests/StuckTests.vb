@@ -3,7 +3,7 @@ Imports System.Reflection
 Public Class StuckTests
   <Fact>
   Public Sub FiveMinutesAt99PercentMovesTheRowToTheEndAndStartsTheNext()
-    Using app As New Driver
+    Driver.Run(Sub(app)
       For Each name As String In {"first", "second"}
         Call New Downloadings().InsertNewURL(New Downloadings.Downloading With {.URL = "http://127.0.0.1:9/" & name & ".html", .Path = app.Folder, .Checked = True})
       Next
@@ -14,6 +14,6 @@ Public Class StuckTests
       Assert.Equal({"http://127.0.0.1:9/second.html", "http://127.0.0.1:9/first.html"}, main.Lst.Items.Cast(Of ListViewItem).Select(Function(row) row.Text))
       Assert.Equal({"Navigating", "Retry on last"}, main.Lst.Items.Cast(Of ListViewItem).Select(Function(row) row.SubItems(1).Text))
       Assert.False(main.Lst.Enabled)
-    End Using
+    End Sub)
   End Sub
 End Class
