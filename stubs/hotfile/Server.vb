@@ -1,6 +1,7 @@
 ' Stand-in for hotfile.com, which can't be reached from this machine: an HTTP server on one port,
 ' which the program reaches at 127.0.0.1 through its proxy setting (http_proxy), so that links keep
-' the hotfile.com host; it takes any host name (Mono's HttpListener then listens on every address). It serves the files of one folder:
+' the hotfile.com host (to take that host name, Mono's HttpListener listens on every address). It
+' serves the files of one folder:
 '   http://hotfile.com/dl/<id>/<key>/<name>.html  a page whose form holds the REGULAR DOWNLOAD button
 '   (its action: the same page with ?free=1, which holds the link below)
 '   http://hotfile.com/get/<id>/<key>/<name>      the bytes of <name>, or 404 where the folder lacks it
