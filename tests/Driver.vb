@@ -58,6 +58,11 @@ Public Class Driver
     If failure IsNot Nothing Then failure.Throw()
   End Sub
 
+  ' A checked link to be downloaded into the folder given, else the temporary folder.
+  Public Shared Function Link(ByVal url As String, Optional ByVal folder As String = Nothing) As Downloadings.Downloading
+    Return New Downloadings.Downloading With {.URL = url, .Path = If(folder, Path.GetTempPath()), .Checked = True}
+  End Function
+
   Public ReadOnly Property Main() As FrmMain
     Get
       Return HotFileAutoDownloader.My.MyProject.Forms.FrmMain

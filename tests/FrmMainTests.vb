@@ -1,8 +1,4 @@
 Public Class FrmMainTests
-  Private Shared Function Link(ByVal url As String, Optional ByVal checked As Boolean = True) As Downloadings.Downloading
-    Return New Downloadings.Downloading With {.URL = url, .Path = Path.GetTempPath(), .Checked = checked}
-  End Function
-
   ' A folder put first on PATH holding a program of that name that writes its arguments to a file.
   Private Shared Function FakeProgram(ByVal app As Driver, ByVal name As String) As String
     Dim script As String = Path.Combine(app.Folder, name)
@@ -15,7 +11,7 @@ Public Class FrmMainTests
   <Fact>
   Public Sub StartShowsTheThreeListsWithDownloadingSelected()
     Driver.Run(Sub(app)
-      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
+      Call New Downloadings().InsertNewURL(Driver.Link("http://hotfile.com/dl/1/a/one.zip.html"))
       Dim main As FrmMain = app.Show()
       Dim root As TreeNode = main.TV.Nodes(0)
       Assert.Equal("HotFile AutoDownloader", root.Text)
@@ -30,8 +26,8 @@ Public Class FrmMainTests
   <Fact>
   Public Sub SelectingANodeListsItsTable()
     Driver.Run(Sub(app)
-      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/queued.zip.html"))
-      Call New Completeds().InsertNewURL(Link("http://hotfile.com/dl/2/b/done.zip.html"))
+      Call New Downloadings().InsertNewURL(Driver.Link("http://hotfile.com/dl/1/a/queued.zip.html"))
+      Call New Completeds().InsertNewURL(Driver.Link("http://hotfile.com/dl/2/b/done.zip.html"))
       Dim main As FrmMain = app.Show()
       main.TV.SelectedNode = main.TV.Nodes(0).Nodes("Completed")
       Assert.Equal({"http://hotfile.com/dl/2/b/done.zip.html", "Completed"}, {main.Lst.Items(0).Text, main.Lst.Items(0).SubItems(1).Text})
@@ -69,7 +65,7 @@ Public Class FrmMainTests
   <Fact>
   Public Sub ImportAddsNewLinksAndRefusesListedOnes()
     Driver.Run(Sub(app)
-      Call New Completeds().InsertNewURL(Link("http://127.0.0.1:9/done.html"))
+      Call New Completeds().InsertNewURL(Driver.Link("http://127.0.0.1:9/done.html"))
       Dim links As String = Path.Combine(app.Folder, "links.txt")
       File.WriteAllLines(links, {"http://127.0.0.1:9/a.html", "http://127.0.0.1:9/done.html", "http://127.0.0.1:9/b.html"})
       Dim main As FrmMain = app.Show()
@@ -91,7 +87,7 @@ Public Class FrmMainTests
   <Fact>
   Public Sub EditStoresTheChangedLinkAndFolder()
     Driver.Run(Sub(app)
-      Call New Downloadings().InsertNewURL(Link("http://127.0.0.1:9/old.html"))
+      Call New Downloadings().InsertNewURL(Driver.Link("http://127.0.0.1:9/old.html"))
       Dim main As FrmMain = app.Show()
       Dim opened As String = Nothing
       app.Answer = DialogResult.Yes
@@ -114,8 +110,8 @@ Public Class FrmMainTests
   <Fact>
   Public Sub DeleteRemovesTheSelectedRowsFromListAndTable()
     Driver.Run(Sub(app)
-      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
-      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/2/a/two.zip.html"))
+      Call New Downloadings().InsertNewURL(Driver.Link("http://hotfile.com/dl/1/a/one.zip.html"))
+      Call New Downloadings().InsertNewURL(Driver.Link("http://hotfile.com/dl/2/a/two.zip.html"))
       Dim main As FrmMain = app.Show()
       main.Lst.Items(0).Selected = True
       main.btnDelete.PerformClick()
@@ -129,7 +125,7 @@ Public Class FrmMainTests
   <Fact>
   Public Sub CheckMarksAreStored()
     Driver.Run(Sub(app)
-      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
+      Call New Downloadings().InsertNewURL(Driver.Link("http://hotfile.com/dl/1/a/one.zip.html"))
       Dim main As FrmMain = app.Show()
       main.Lst.Items(0).Checked = False
       Assert.False(New Downloadings().GetRecords().Single().Checked)
@@ -143,8 +139,8 @@ Public Class FrmMainTests
   <Fact>
   Public Sub SelectAllAndCopyUrl()
     Driver.Run(Sub(app)
-      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
-      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/2/a/two.zip.html"))
+      Call New Downloadings().InsertNewURL(Driver.Link("http://hotfile.com/dl/1/a/one.zip.html"))
+      Call New Downloadings().InsertNewURL(Driver.Link("http://hotfile.com/dl/2/a/two.zip.html"))
       Dim main As FrmMain = app.Show()
       main.mnmSelectAll.PerformClick()
       Assert.Equal(2, main.Lst.SelectedItems.Count)
@@ -156,8 +152,8 @@ Public Class FrmMainTests
   <Fact>
   Public Sub ExportWritesTheShownUrls()
     Driver.Run(Sub(app)
-      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
-      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/2/a/two.zip.html"))
+      Call New Downloadings().InsertNewURL(Driver.Link("http://hotfile.com/dl/1/a/one.zip.html"))
+      Call New Downloadings().InsertNewURL(Driver.Link("http://hotfile.com/dl/2/a/two.zip.html"))
       Dim main As FrmMain = app.Show()
       Dim target As String = Path.Combine(app.Folder, "urls.txt")
       app.Drive = Sub(form)
@@ -173,7 +169,7 @@ Public Class FrmMainTests
   Public Sub OpenDirectoryStartsExplorerWithTheRowsFolder()
     Driver.Run(Sub(app)
       Dim args As String = FakeProgram(app, "Explorer")
-      Call New Downloadings().InsertNewURL(Link("http://hotfile.com/dl/1/a/one.zip.html"))
+      Call New Downloadings().InsertNewURL(Driver.Link("http://hotfile.com/dl/1/a/one.zip.html"))
       Dim main As FrmMain = app.Show()
       main.Lst.Items(0).Selected = True
       main.mnuOpenDir.PerformClick()

@@ -18,7 +18,7 @@ Public Class RunTests
   Private Shared Sub Queue(ByVal app As Driver, ByVal ParamArray names() As String)
     Directory.CreateDirectory(Path.Combine(app.Folder, "in"))
     For Each name As String In names
-      Call New Downloadings().InsertNewURL(New Downloadings.Downloading With {.URL = "http://hotfile.com/dl/1/k/" & name & ".html", .Path = Path.Combine(app.Folder, "in"), .Checked = True})
+      Call New Downloadings().InsertNewURL(Driver.Link("http://hotfile.com/dl/1/k/" & name & ".html", Path.Combine(app.Folder, "in")))
     Next
   End Sub
 

@@ -5,7 +5,7 @@ Public Class StuckTests
   Public Sub FiveMinutesAt99PercentMovesTheRowToTheEndAndStartsTheNext()
     Driver.Run(Sub(app)
       For Each name As String In {"first", "second"}
-        Call New Downloadings().InsertNewURL(New Downloadings.Downloading With {.URL = "http://127.0.0.1:9/" & name & ".html", .Path = app.Folder, .Checked = True})
+        Call New Downloadings().InsertNewURL(Driver.Link("http://127.0.0.1:9/" & name & ".html", app.Folder))
       Next
       Dim main As FrmMain = app.Show()
       main.btnStart.PerformClick()

@@ -3,7 +3,7 @@ Public Class WindowTests
   Private Shared Sub Waiting(ByVal app As Driver)
     Dim page As String = Path.Combine(app.Folder, "wait.html")
     File.WriteAllText(page, "<html><body><h2>file.zip</h2><div id=freebut> <input type=button class=disabled value=""REGULAR DOWNLOAD""></div><span class=size>| 1.0 KB</span></body></html>")
-    Call New Downloadings().InsertNewURL(New Downloadings.Downloading With {.URL = New Uri(page).AbsoluteUri, .Path = app.Folder, .Checked = True})
+    Call New Downloadings().InsertNewURL(Driver.Link(New Uri(page).AbsoluteUri, app.Folder))
   End Sub
 
   <Fact>
