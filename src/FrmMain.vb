@@ -277,6 +277,13 @@ Public Class FrmMain
   End Sub
 
   ''' <summary>
+  ''' Left to its finalizer, the tray icon would close its balloon after the window system is gone.
+  ''' </summary>
+  Private Sub FrmMain_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    NotifyIcon.Dispose()
+  End Sub
+
+  ''' <summary>
   ''' Minimizing hides the form to the tray; NotifyIcon_MouseClick restores it.
   ''' </summary>
   Private Sub FrmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
@@ -783,8 +790,9 @@ Public Class FrmMain
       Percents99_Count = 0
       AbortDownload()
       Lst.CheckedItems(0).SubItems(1).Text = "Retry on last"
-      Lst.Items.Add(Lst.CheckedItems(0).Clone())
-      Lst.Items.RemoveAt(Lst.CheckedItems(0).Index)
+      Dim item As ListViewItem = Lst.CheckedItems(0)
+      Lst.Items.Remove(item)
+      Lst.Items.Add(item)
       ' AbortDownload unlocked the list; Start locks it again for the next item.
       btnStart_Click(sender, e)
     ElseIf Lst.CheckedItems(0).SubItems(1).Text = "99%" Then

@@ -13,6 +13,9 @@ Public Class StuckTests
       GetType(FrmMain).GetMethod("Percents99_Tick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, {main.Percents99, EventArgs.Empty})
       Assert.Equal({"http://127.0.0.1:9/second.html", "http://127.0.0.1:9/first.html"}, main.Lst.Items.Cast(Of ListViewItem).Select(Function(row) row.Text))
       Assert.Equal({"Navigating", "Retry on last"}, main.Lst.Items.Cast(Of ListViewItem).Select(Function(row) row.SubItems(1).Text))
+      ' Its folder column is still laid out on its own row, not on the row that it left.
+      Dim moved As ListViewItem = main.Lst.Items(1)
+      Assert.Equal(moved.Bounds.Y, moved.SubItems(2).Bounds.Y)
       Assert.False(main.Lst.Enabled)
     End Sub)
   End Sub
