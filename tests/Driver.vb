@@ -16,8 +16,14 @@ Public Class Driver
   Public Drive As Action(Of Form)
   Private Driven As New List(Of Form)
   Private WithEvents Closer As New Windows.Forms.Timer With {.Interval = 100}
+  ' The folders that the program remembers with SaveSetting, put back when the test ends. Its name for
+  ' itself is that of the test host on Windows and of its own assembly under Mono.
+  Private ReadOnly Kept As New Dictionary(Of String, String(,))
 
   Private Sub New()
+    For Each name As String In {Application.ProductName, GetType(FrmMain).Assembly.GetCustomAttribute(Of AssemblyProductAttribute)().Product}
+      Kept(name) = GetAllSettings(name, "Settings")
+    Next
     Directory.CreateDirectory(Folder)
     AppDomain.CurrentDomain.SetData("DataDirectory", Folder)
     HotFileAutoDownloader.My.MyProject.Forms.FrmMain = Nothing
@@ -109,5 +115,14 @@ Public Class Driver
 
   Public Sub Dispose() Implements IDisposable.Dispose
     Closer.Stop()
+    For Each name As String In Kept.Keys
+      If GetAllSettings(name, "Settings") IsNot Nothing Then DeleteSetting(name, "Settings")
+      Dim values As String(,) = Kept(name)
+      If values IsNot Nothing Then
+        For row As Integer = 0 To values.GetUpperBound(0)
+          SaveSetting(name, "Settings", values(row, 0), values(row, 1))
+        Next
+      End If
+    Next
   End Sub
 End Class
