@@ -242,14 +242,19 @@ Public Class FrmMain
     End If
   End Sub
   Sub DownLoadFileInBackground()
+    ' On Th the work is handed to the window's thread, so that the WebClient raises its events there.
+    If InvokeRequired Then
+      Invoke(New MethodInvoker(AddressOf DownLoadFileInBackground))
+      Return
+    End If
     ' URL is never reset to Nothing in this class, so the else branch only runs before any link
     ' has been detected.
     If Not URL Is Nothing Then
       Wc = New WebClient()
       AddHandler Wc.DownloadProgressChanged, AddressOf OnDownloadProgressChanged
       AddHandler Wc.DownloadFileCompleted, AddressOf OnFileDownloadCompleted
-      ' DownloadFileAsync returns at once, so when this runs on Th the thread ends right after.
-      ' Progress and completion then arrive only through the WebClient events.
+      ' DownloadFileAsync returns at once. Progress and completion then arrive only through the
+      ' WebClient events.
       Wc.DownloadFileAsync(New Uri(URL), Filepath)
       DisplayDownloadBaloon()
     Else
@@ -304,8 +309,8 @@ Public Class FrmMain
     End If
     TV.ExpandAll()
     TV.SelectedNode = TV.Nodes(0).Nodes(0)
-    ' The check is turned off because the first download is begun on Th, so its WebClient events
-    ' may be raised off the UI thread while they still write to Lst.
+    ' The first download is begun on Th, which hands its work to the window's thread, so the
+    ' WebClient events of every download are raised there. The check is turned off all the same.
     Control.CheckForIllegalCrossThreadCalls = False
     NotifyIcon.Icon = My.Resources.download_server
   End Sub

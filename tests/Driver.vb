@@ -105,7 +105,8 @@ Public Class Driver
     Driven.Add(top)
     Dim text As FieldInfo = top.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
     If text IsNot Nothing Then
-      Messages.Add(CStr(text.GetValue(top)))
+      ' The program opens its boxes on the window's thread; one opened on another is marked.
+      Messages.Add(If(top.InvokeRequired, "Off the window's thread: ", "") & CStr(text.GetValue(top)))
       top.DialogResult = Answer
     ElseIf Drive IsNot Nothing Then
       ' After this tick, so that the boxes that the dialog opens are answered by the next ones.

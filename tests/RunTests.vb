@@ -30,12 +30,17 @@ Public Class RunTests
     Driver.Run(Sub(app)
       Queue(app, "one.bin", "missing.bin")
       Dim main As FrmMain = app.Show()
+      ' The first run downloads one.bin alone, so that it ends with the session's first download.
+      main.Lst.Items(1).Checked = False
       main.btnStart.PerformClick()
       Assert.True(app.Pump(Function() app.Messages.Count > 0))
-      Assert.Equal("There isn't any Item 'Checked' for Download.", app.Messages.Single())
       Assert.Equal(bytes, File.ReadAllBytes(Path.Combine(app.Folder, "in", "one.bin")))
       Assert.Equal("http://hotfile.com/dl/1/k/one.bin.html", New Completeds().GetRecords().Single().URL)
       Assert.Equal("Completed (1)", main.TV.Nodes(0).Nodes("Completed").Text)
+      main.Lst.Items(0).Checked = True
+      main.btnStart.PerformClick()
+      Assert.True(app.Pump(Function() app.Messages.Count > 1))
+      Assert.Equal(Enumerable.Repeat("There isn't any Item 'Checked' for Download.", 2), app.Messages)
       Dim failed As ListViewItem = main.Lst.Items.Cast(Of ListViewItem).Single()
       Assert.Equal({"http://hotfile.com/dl/1/k/missing.bin.html", "Error"}, {failed.Text, failed.SubItems(1).Text})
       Assert.False(failed.Checked)
