@@ -754,6 +754,7 @@ Public Class FrmMain
     Th.Abort()
     btnStop.Enabled = False
     RefreshTimer.Enabled = False
+    Percents99.Enabled = False
     Lst.Enabled = True
     TV.Enabled = True
     ' This expects a checked row, as there is during a run.
