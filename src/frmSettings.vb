@@ -5,15 +5,15 @@ Public Class FrmSettings
         ' Built-in actions are names that are all extension, so GetExtension(".LogOff") returns
         ' ".LogOff" and picks its case.
         Dim ext As String = IO.Path.GetExtension(CStr(cmbProgram.SelectedItem))
-        Select Case ext
-            Case ".ShutDown"
+        Select Case ext.ToLower()
+            Case ".shutdown"
                 If BeepOnEvent.Checked Then Console.Beep(800, 100)
                 ' -f closes programs without asking; -t 180 delays the action by 180 seconds.
                 Process.Start("ShutDown", "-s -f -t 180")
-            Case ".LogOff"
+            Case ".logoff"
                 If BeepOnEvent.Checked Then Console.Beep(1400, 100)
                 Process.Start("ShutDown", "-l -f -t 180")
-            Case ".Restart"
+            Case ".restart"
                 If BeepOnEvent.Checked Then Console.Beep(1100, 100)
                 Process.Start("ShutDown", "-r -f -t 180")
             Case ".txt"

@@ -192,6 +192,14 @@ Public Class FrmMainTests
       Assert.True(app.Pump(Function() File.Exists(args)))
       Assert.Equal("-s -f -t 180", File.ReadAllText(args).Trim())
       Assert.Equal("There isn't any Item 'Checked' for Download.", app.Messages.Single())
+      ' A text file opens in Notepad, whatever the case of its extension.
+      Dim notepad As String = FakeProgram(app, "notepad.exe")
+      Dim notes As String = Path.Combine(app.Folder, "notes.TXT")
+      File.WriteAllText(notes, "")
+      settings.cmbProgram.SelectedIndex = settings.cmbProgram.Items.Add(notes)
+      settings.runProgram()
+      Assert.True(app.Pump(Function() File.Exists(notepad)))
+      Assert.Equal(notes, File.ReadAllText(notepad).Trim())
     End Sub)
   End Sub
 
