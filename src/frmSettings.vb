@@ -99,11 +99,12 @@ Public Class FrmSettings
         End Function
 
         Public Sub Add(ByVal NewProgramName As String)
-            ' The name is looked for anywhere in the file, so one contained in a longer entry is
-            ' not written.
-            If IO.File.ReadAllText(Filename, System.Text.Encoding.UTF8).IndexOf(NewProgramName) < 0 Then
-                IO.File.AppendAllText(Filename, NewProgramName & vbCrLf)
-            End If
+            ' The name is compared with each entry as Load reads it, so one contained in a longer
+            ' entry is still written.
+            For Each record As String In GetRecords()
+                If record.Trim = NewProgramName Then Return
+            Next
+            IO.File.AppendAllText(Filename, NewProgramName & vbCrLf)
         End Sub
     End Class
 End Class
