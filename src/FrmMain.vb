@@ -395,6 +395,7 @@ Public Class FrmMain
       btnStop.Enabled = False
     Else
       btnStart.Enabled = False
+      btnStop.Enabled = False
     End If
   End Sub
 

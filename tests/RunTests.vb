@@ -45,6 +45,8 @@ Public Class RunTests
       Assert.Equal({"http://hotfile.com/dl/1/k/missing.bin.html", "Error"}, {failed.Text, failed.SubItems(1).Text})
       Assert.False(failed.Checked)
       Assert.True(main.Lst.Enabled)
+      ' The run has ended, so Stop, which expects a checked row, is off.
+      Assert.False(main.btnStop.Enabled)
     End Sub)
   End Sub
 End Class
