@@ -39,7 +39,7 @@ Public Class FrmMain
     If Lst.CheckedItems.Count() > 0 Then
       isClickedOnFree = False
       Dim tmpstr As String = Lst.CheckedItems(0).Text
-      Lst.CheckedItems(0).SubItems(1).Text = "Navigating"
+      Lst.CheckedItems(0).SubItems(CColStatus).Text = "Navigating"
       Browser.Navigate(tmpstr)
     Else
       RefreshTimer.Enabled = False
@@ -119,10 +119,10 @@ Public Class FrmMain
           ' The link runs up to the next double quote. With no quote after it the length is
           ' negative and Substring throws.
           URL = Doc.Substring(iPos, Doc.IndexOf(Chr(34), iPos + 10) - iPos)
-          Lst.CheckedItems(0).SubItems(1).Text = "Downloading"
+          Lst.CheckedItems(0).SubItems(CColStatus).Text = "Downloading"
           ' Path.GetFileName takes the text after the last slash, so a path column of C:\Dl and a
           ' link ending in /file.zip give C:\Dl\file.zip.
-          Filepath = Lst.CheckedItems(0).SubItems(2).Text() & "\" & System.IO.Path.GetFileName(URL)
+          Filepath = Lst.CheckedItems(0).SubItems(CColPath).Text() & "\" & System.IO.Path.GetFileName(URL)
           ' Only an Unstarted thread can be started. Once Th has run, later downloads begin on the
           ' calling thread instead.
           Select Case Th.ThreadState()
@@ -191,16 +191,16 @@ Public Class FrmMain
     ' TotalBytesToReceive is in bytes and Fix truncates, so 1,536,500 bytes shows as 1,500 KB. An
     ' unknown length of -1 shows as 0 KB.
     Filesize = Fix(e.TotalBytesToReceive / 1024)
-    Lst.CheckedItems(0).SubItems(1).Text = CStr(e.ProgressPercentage) & "%"
-    Lst.CheckedItems(0).SubItems(4).Text = FormatNumber(Filesize, 0) & " KB"
-    Lst.CheckedItems(0).SubItems(5).Text = FormatNumber(Fix(e.BytesReceived / 1024), 0) & "/" & FormatNumber(Filesize, 0) & " KB Downloaded"
+    Lst.CheckedItems(0).SubItems(CColStatus).Text = CStr(e.ProgressPercentage) & "%"
+    Lst.CheckedItems(0).SubItems(CColFileSize).Text = FormatNumber(Filesize, 0) & " KB"
+    Lst.CheckedItems(0).SubItems(CColDescription).Text = FormatNumber(Fix(e.BytesReceived / 1024), 0) & "/" & FormatNumber(Filesize, 0) & " KB Downloaded"
   End Sub
   Private Sub OnFileDownloadCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
     If e.Cancelled Then
-      Lst.CheckedItems(0).SubItems(1).Text = "Canceled"
+      Lst.CheckedItems(0).SubItems(CColStatus).Text = "Canceled"
     ElseIf Not e.Error Is Nothing Then
-      Lst.CheckedItems(0).SubItems(1).Text = "Error"
-      Lst.CheckedItems(0).SubItems(5).Text = e.Error.Message
+      Lst.CheckedItems(0).SubItems(CColStatus).Text = "Error"
+      Lst.CheckedItems(0).SubItems(CColDescription).Text = e.Error.Message
       ' Unchecking takes the row out of CheckedItems, so the next StartNext skips it.
       Lst.CheckedItems(0).Checked = False
       StartNext()
@@ -259,8 +259,8 @@ Public Class FrmMain
       DisplayDownloadBaloon()
     Else
       Dim name As String = Filepath
-      Lst.CheckedItems(0).SubItems(1).Text = "Error"
-      Lst.CheckedItems(0).SubItems(5).Text = "Can't detected the URL."
+      Lst.CheckedItems(0).SubItems(CColStatus).Text = "Error"
+      Lst.CheckedItems(0).SubItems(CColDescription).Text = "Can't detected the URL."
       Lst.CheckedItems(0).Checked = False
       StartNext()
     End If
@@ -599,7 +599,7 @@ Public Class FrmMain
     Dim tmpitem As ListViewItem = Lst.Items(Lst.SelectedItems(0).Index)
     FrmNewURL.btnAdd.Text = "&Save"
     FrmNewURL.txtURL.Text = tmpitem.Text
-    FrmNewURL.txtSaveto.Text = tmpitem.SubItems(2).Text
+    FrmNewURL.txtSaveto.Text = tmpitem.SubItems(CColPath).Text
     FrmNewURL.EditID = Downloadings.GetRecord(tmpitem.Text).ID
     If FrmNewURL.ShowDialog = Windows.Forms.DialogResult.OK Then
       ' The record is reloaded by ID because the URL, the usual lookup key, may have just been
@@ -628,7 +628,7 @@ Public Class FrmMain
 
   Private Sub mnuOpenDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenDir.Click
     Dim tmpitem As ListViewItem = Lst.Items(Lst.SelectedItems(0).Index)
-    Dim tmpstr As String = tmpitem.SubItems(2).Text
+    Dim tmpstr As String = tmpitem.SubItems(CColPath).Text
     ' Quoted so that a folder with spaces reaches Explorer as one argument.
     Process.Start("Explorer", Chr(34) & tmpstr & Chr(34))
   End Sub
@@ -759,7 +759,7 @@ Public Class FrmMain
     Lst.Enabled = True
     TV.Enabled = True
     ' This expects a checked row, as there is during a run.
-    Lst.CheckedItems(0).SubItems(1).Text = "Stoped"
+    Lst.CheckedItems(0).SubItems(CColStatus).Text = "Stoped"
   End Sub
   Sub DisplayDownloadBaloon()
     NotifyIcon.BalloonTipIcon = ToolTipIcon.Info
@@ -796,13 +796,13 @@ Public Class FrmMain
     If Percents99_Count >= 300 Then
       Percents99_Count = 0
       AbortDownload()
-      Lst.CheckedItems(0).SubItems(1).Text = "Retry on last"
+      Lst.CheckedItems(0).SubItems(CColStatus).Text = "Retry on last"
       Dim item As ListViewItem = Lst.CheckedItems(0)
       Lst.Items.Remove(item)
       Lst.Items.Add(item)
       ' AbortDownload unlocked the list; Start locks it again for the next item.
       btnStart_Click(sender, e)
-    ElseIf Lst.CheckedItems(0).SubItems(1).Text = "99%" Then
+    ElseIf Lst.CheckedItems(0).SubItems(CColStatus).Text = "99%" Then
       Percents99_Count = Percents99_Count + 1
       Statusbar.Text = "Now 99% stayed for " & Percents99_Count & " Seconds of 300 Seconds"
     Else
