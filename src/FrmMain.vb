@@ -302,7 +302,7 @@ Public Class FrmMain
     End If
   End Sub
 
-  Private Sub FrmAutoHotFilesDownload_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+  Private Sub FrmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
     Dim ToWhere As String = GetSetting(Application.ProductName, "Settings", "Saveto", Application.StartupPath)
     If Not Directory.Exists(ToWhere) Then
       ToWhere = Application.StartupPath()

@@ -25,7 +25,7 @@ Public Class FrmSettings
         End Select
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub FrmSettings_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Filled only once, so running Load again adds no duplicates.
         If cmbProgram.Items.Count <= 0 Then
             cmbProgram.Items.Add(".ShutDown")
