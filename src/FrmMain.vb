@@ -604,10 +604,10 @@ Public Class FrmMain
     If FrmNewURL.ShowDialog = Windows.Forms.DialogResult.OK Then
       ' The record is reloaded by ID because the URL, the usual lookup key, may have just been
       ' edited.
-      Dim len As Downloadings.Downloading = Downloadings.GetRecord(FrmNewURL.EditID)
-      len.URL = FrmNewURL.txtURL.Text
-      len.Path = FrmNewURL.txtSaveto.Text
-      Downloadings.UpdateURL(len)
+      Dim item As Downloadings.Downloading = Downloadings.GetRecord(FrmNewURL.EditID)
+      item.URL = FrmNewURL.txtURL.Text
+      item.Path = FrmNewURL.txtSaveto.Text
+      Downloadings.UpdateURL(item)
       FillLst()
     End If
   End Sub
