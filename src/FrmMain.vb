@@ -258,7 +258,6 @@ Public Class FrmMain
       Wc.DownloadFileAsync(New Uri(URL), Filepath)
       DisplayDownloadBaloon()
     Else
-      Dim name As String = Filepath
       Lst.CheckedItems(0).SubItems(CColStatus).Text = "Error"
       Lst.CheckedItems(0).SubItems(CColDescription).Text = "Can't detected the URL."
       Lst.CheckedItems(0).Checked = False
@@ -303,10 +302,6 @@ Public Class FrmMain
   End Sub
 
   Private Sub FrmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-    Dim ToWhere As String = GetSetting(Application.ProductName, "Settings", "Saveto", Application.StartupPath)
-    If Not Directory.Exists(ToWhere) Then
-      ToWhere = Application.StartupPath()
-    End If
     TV.ExpandAll()
     TV.SelectedNode = TV.Nodes(0).Nodes(0)
     ' The first download is begun on Th, which hands its work to the window's thread, so the

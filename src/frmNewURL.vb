@@ -48,8 +48,6 @@ Public Class FrmNewURL
     End Sub
 
     Private Function UrlIsValid(ByVal url As String) As Boolean
-        Dim result As Boolean = False
-
         ' Without a scheme the request cannot be created and the check returns False.
         If url.ToLower.StartsWith("www.") Then url = "http://" & url
 
